@@ -309,10 +309,10 @@ Module Subs
     ''' </summary>
     Public Function StartupPath() As String
         Try	'Compact Frameworks 2
-            Return System.IO.Path.GetDirectoryName(Reflection.Assembly.GetExecutingAssembly.GetName.CodeBase)
+            Return System.IO.Path.GetDirectoryName(New Uri(Reflection.Assembly.GetExecutingAssembly.GetName.CodeBase).LocalPath)
 
         Catch	'Compact Frameworks 1
-            Return System.IO.Path.GetDirectoryName(Reflection.Assembly.GetExecutingAssembly.GetModules(0).FullyQualifiedName)
+            Return System.IO.Path.GetDirectoryName(Reflection.Assembly.GetExecutingAssembly.GetModules()(0).FullyQualifiedName)
 
         End Try
     End Function

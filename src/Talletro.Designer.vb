@@ -138,6 +138,7 @@ Partial Class Talletro
         Me.tlbMainMenu.Buttons.Add(Me.tlbbSpacer4)
         Me.tlbMainMenu.Buttons.Add(Me.tlbbSpacer5)
         Me.tlbMainMenu.ImageList = Me.imglMainMenu
+        Me.tlbMainMenu.Dock = System.Windows.Forms.DockStyle.Bottom
         Me.tlbMainMenu.Name = "tlbMainMenu"
         '
         'tlbbFile
@@ -214,6 +215,7 @@ Partial Class Talletro
         Me.mmiFile.MenuItems.Add(Me.mmiDictionary)
         Me.mmiFile.MenuItems.Add(Me.mmiOptions)
         Me.mmiFile.MenuItems.Add(Me.mmiShowReg)
+        Me.mmiFile.MenuItems.Add(Me.mmiClose)
         resources.ApplyResources(Me.mmiFile, "mmiFile")
         '
         'mmiVerbs
@@ -291,6 +293,7 @@ Partial Class Talletro
         Me.ctmFile.MenuItems.Add(Me.cmiDictionary)
         Me.ctmFile.MenuItems.Add(Me.cmiOptions)
         Me.ctmFile.MenuItems.Add(Me.cmiShowReg)
+        Me.ctmFile.MenuItems.Add(Me.cmiClose)
         '
         'cmiVerbs
         '

@@ -1857,6 +1857,22 @@ Public Class Talletro
         mmiDeleteEntry.Enabled = True
     End Sub
 
+    ''' <summary>
+    ''' The device gave the form the screen between its top bar and the bottom bar that held the
+    ''' toolbar. Here the toolbar lies inside the form, so the layout works on the client area above it.
+    ''' </summary>
+    Public Shadows ReadOnly Property Height As Integer
+        Get
+            Return ClientSize.Height - tlbMainMenu.Height
+        End Get
+    End Property
+
+    Public Shadows ReadOnly Property Width As Integer
+        Get
+            Return ClientSize.Width
+        End Get
+    End Property
+
     'Setzen der für die Linguraisoberfläche notwendigen Parameter und Vorbereitung des Talletro
     '-------------------------------------------------------------------------------------------
     'Wenn inputpanel ausgeschaltet
@@ -2002,10 +2018,13 @@ Public Class Talletro
                     Catch
                     End Try
                     Try
-                        tlbMainMenu.Buttons.Add(tlbbFile)
-                        tlbMainMenu.Buttons.Add(tlbbEdit)
-                        tlbMainMenu.Buttons.Add(tlbbHelp)
-                        tlbMainMenu.Buttons.Add(tlbbSpacer1)
+                        ' The device's toolbar refused a button it already held; the desktop's adds it twice.
+                        If Not tlbMainMenu.Buttons.Contains(tlbbFile) Then
+                            tlbMainMenu.Buttons.Add(tlbbFile)
+                            tlbMainMenu.Buttons.Add(tlbbEdit)
+                            tlbMainMenu.Buttons.Add(tlbbHelp)
+                            tlbMainMenu.Buttons.Add(tlbbSpacer1)
+                        End If
                     Catch
                     End Try
                     tlbMainMenu.Buttons.Add(tlbbLanguage)
@@ -2056,10 +2075,13 @@ Public Class Talletro
                     Catch ex As Exception
                     End Try
                     Try
-                        tlbMainMenu.Buttons.Add(tlbbFile)
-                        tlbMainMenu.Buttons.Add(tlbbEdit)
-                        tlbMainMenu.Buttons.Add(tlbbHelp)
-                        tlbMainMenu.Buttons.Add(tlbbSpacer1)
+                        ' The device's toolbar refused a button it already held; the desktop's adds it twice.
+                        If Not tlbMainMenu.Buttons.Contains(tlbbFile) Then
+                            tlbMainMenu.Buttons.Add(tlbbFile)
+                            tlbMainMenu.Buttons.Add(tlbbEdit)
+                            tlbMainMenu.Buttons.Add(tlbbHelp)
+                            tlbMainMenu.Buttons.Add(tlbbSpacer1)
+                        End If
                     Catch
                     End Try
                     tlbMainMenu.Buttons.Add(tlbbSpacer3)
