@@ -1,0 +1,126 @@
+Imports System.Threading
+Imports Mono.Data.Sqlite
+
+''' <summary>
+''' Runs the program in the test process as it runs itself: its forms are the default instances
+''' its modules use (one set per thread, so each test starts a fresh program on its own thread),
+''' started in a fresh folder beside the exe. The dialogs a path raises are answered by steps the
+''' test queues beforehand.
+''' </summary>
+Friend Module Harness
+    Friend ReadOnly Property Forms As Global.Talletro.en.My.MyProject.MyForms
+        Get
+            Return Global.Talletro.en.My.MyProject.Forms
+        End Get
+    End Property
+
+    Friend ReadOnly Property Folder As String = IO.Path.GetDirectoryName(New Uri(GetType(Harness).Assembly.CodeBase).LocalPath)
+
+    Private ReadOnly steps As New Queue(Of KeyValuePair(Of String, Action(Of Form)))
+    Friend ReadOnly Messages As New List(Of String)
+
+    ''' <summary>Runs body on a new STA thread with the program started in a fresh folder.</summary>
+    Friend Sub RunProgram(ByVal body As Action, Optional ByVal freshFolder As Boolean = True)
+        Dim failure As Exception = Nothing
+        Dim thread As New Thread(
+            Sub()
+                Dim tmrSteps As New System.Windows.Forms.Timer With {.Interval = 50}
+                AddHandler tmrSteps.Tick, AddressOf RunStep
+                tmrSteps.Start()
+                Try
+                    If freshFolder Then MakeFreshFolder()
+                    Forms.Talletro.Show()
+                    Pump(100)
+                    body()
+                Catch ex As Exception
+                    failure = ex
+                Finally
+                    tmrSteps.Stop()
+                    For Each form As Form In New List(Of Form)(Application.OpenForms.Cast(Of Form))
+                        form.Dispose()
+                    Next
+                End Try
+            End Sub)
+        thread.SetApartmentState(ApartmentState.STA)
+        thread.Start()
+        If Not thread.Join(60000) Then Throw New TimeoutException("The program did not come back; a dialog waits for an answer.")
+        Dim pending As Integer = steps.Count
+        steps.Clear()
+        If failure IsNot Nothing Then Throw New Exception(failure.ToString())
+        Assert.Equal(0, pending)
+    End Sub
+
+    Friend Sub MakeFreshFolder()
+        For Each name As String In {"settings.txt", "RemWords.txt", "urls.txt", "key.txt", "nosqlb", "sqlce_wince", "TalletroDB.sdf"}
+            IO.File.Delete(IO.Path.Combine(Folder, name))
+        Next
+        For Each key As String() In {New String() {"WinSYSrun", "59x3"}, New String() {"IExploreCE", "3CE"}}
+            Try
+                DeleteSetting(key(0), key(1))
+            Catch
+            End Try
+        Next
+        MakeDatabase(IO.Path.Combine(Folder, "TalletroDB.sdf"))
+        Messages.Clear()
+    End Sub
+
+    ''' <summary>A database made from the program's TalletroDB.sql.</summary>
+    Friend Sub MakeDatabase(ByVal path As String)
+        Using connection As New SqliteConnection("Data Source=" & path)
+            connection.Open()
+            Using command As New SqliteCommand(IO.File.ReadAllText(IO.Path.Combine(Folder, "TalletroDB.sql")), connection)
+                command.ExecuteNonQuery()
+            End Using
+        End Using
+    End Sub
+
+    Friend Function Query(ByVal sql As String) As List(Of String)
+        Dim rows As New List(Of String)
+        Using connection As New SqliteConnection("Data Source=" & IO.Path.Combine(Folder, "TalletroDB.sdf"))
+            connection.Open()
+            Using reader As SqliteDataReader = New SqliteCommand(sql, connection).ExecuteReader()
+                While reader.Read()
+                    Dim fields(reader.FieldCount - 1) As Object
+                    reader.GetValues(fields)
+                    rows.Add(String.Join("|", fields))
+                End While
+            End Using
+        End Using
+        Return rows
+    End Function
+
+    ''' <summary>When a form of this type is the newest open one, runs the action on it.</summary>
+    Friend Sub WhenShown(ByVal typeName As String, ByVal action As Action(Of Form))
+        steps.Enqueue(New KeyValuePair(Of String, Action(Of Form))(typeName, action))
+    End Sub
+
+    ''' <summary>Answers the next message box with the button of this result; its text is kept in Messages.</summary>
+    Friend Sub Reply(ByVal result As DialogResult)
+        WhenShown("MessageBoxForm",
+            Sub(box)
+                Messages.Add(CStr(Field(box, "msgbox_text")))
+                CType(Field(box, "buttons"), Button()).First(Function(b) b IsNot Nothing AndAlso b.Text.Replace("&", "") = result.ToString()).PerformClick()
+            End Sub)
+    End Sub
+
+    Private Function Field(ByVal box As Form, ByVal name As String) As Object
+        Return box.GetType().GetField(name, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(box)
+    End Function
+
+    Private Sub RunStep(ByVal sender As Object, ByVal e As EventArgs)
+        If steps.Count = 0 Then Exit Sub
+        Dim newest As Form = Application.OpenForms.Cast(Of Form)().LastOrDefault(Function(f) f.Visible)
+        If newest IsNot Nothing AndAlso newest.GetType().Name = steps.Peek().Key Then
+            steps.Dequeue().Value.Invoke(newest)
+        End If
+    End Sub
+
+    ''' <summary>Lets the program's timers and messages run for the given time.</summary>
+    Friend Sub Pump(ByVal milliseconds As Integer)
+        Dim until As Date = Date.Now.AddMilliseconds(milliseconds)
+        Do
+            Application.DoEvents()
+            Thread.Sleep(10)
+        Loop While Date.Now < until
+    End Sub
+End Module

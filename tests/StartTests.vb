@@ -1,0 +1,60 @@
+''' <summary>J1 start, J16 Info, J18 Quit.</summary>
+Public Class StartTests
+
+    <Fact>
+    Public Sub FreshStartWritesDefaultSettingsAndOpensTheDatabase()
+        RunProgram(
+            Sub()
+                Dim lines As String() = IO.File.ReadAllLines(IO.Path.Combine(Folder, "settings.txt"))
+                Assert.Equal({"button", "simple", "0,75", "german", "tree", "blue", "symbols", "beige", "EnGe", "yes"}, lines.Take(10).ToArray())
+                Assert.Equal(Folder & "\TalletroDB.sdf", lines(10))
+                Assert.True(Forms.Talletro.ntfBackground.Visible)
+                Assert.Equal(50, Global.Talletro.en.Variables.txtEditMean.Count(Function(box) box IsNot Nothing AndAlso box.Parent Is Forms.EditAdd.pnlEditMeanings))
+                Forms.Talletro.txtSearch.Text = "table"
+                Forms.Talletro.btnSearch.PerformClick()
+                Assert.Equal("Tisch (m)", Forms.Talletro.trvMean.Nodes(0).Nodes(0).Text)
+            End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub StartReadsSettingsHistoryAndUrls()
+        MakeFreshFolder()
+        IO.File.WriteAllLines(IO.Path.Combine(Folder, "settings.txt"), {"auto", "global", "1,5", "english", "list", "red", "both", "grey", "GeEn", "no", Folder & "\TalletroDB.sdf"})
+        IO.File.WriteAllLines(IO.Path.Combine(Folder, "RemWords.txt"), {"?e?house", "?g?Tisch"})
+        IO.File.WriteAllLines(IO.Path.Combine(Folder, "urls.txt"), {"shop.example", "http://shop.example/buy"})
+        RunProgram(
+            Sub()
+                Dim main = Forms.Talletro
+                Assert.Equal(1500, main.tmrSearch.Interval)
+                Assert.False(main.btnSearch.Visible)
+                Assert.True(Forms.Options.rbtnTXTglobal.Checked)
+                Assert.True(main.lbMean.Visible)
+                Assert.Same(main.mmMenu, main.Menu)
+                Assert.Equal("Quit", main.mmiClose.Text)
+                Assert.Equal(Color.Gainsboro, main.lbWords.BackColor)
+                Assert.True(main.mmiDicGeEn.Checked)
+                Assert.False(main.ntfBackground.Visible)
+                Assert.Equal({"?e?house", "?g?Tisch"}, main.lbOldWords.Items.Cast(Of String).ToArray())
+                Assert.Equal("shop.example", Forms.frmReg.llbReg.Text)
+            End Sub, freshFolder:=False)
+    End Sub
+
+    <Fact>
+    Public Sub InfoShowsTheProgramBox()
+        Reply(DialogResult.OK)
+        RunProgram(Sub() Forms.Talletro.mmiInfo.PerformClick())
+        Assert.StartsWith("Talletro: Version 2.0", Messages.Single())
+    End Sub
+
+    <Fact>
+    Public Sub QuitFromTheFileMenuClosesTheProgram()
+        RunProgram(
+            Sub()
+                Assert.Contains(Forms.Talletro.mmiClose, Forms.Talletro.mmiFile.MenuItems.Cast(Of MenuItem))
+                Assert.Contains(Forms.Talletro.cmiClose, Forms.Talletro.ctmFile.MenuItems.Cast(Of MenuItem))
+                Forms.Talletro.mmiClose.PerformClick()
+                Assert.True(Forms.Talletro.IsDisposed OrElse Not Forms.Talletro.Visible)
+                Assert.False(Forms.Talletro.ntfBackground.Visible)
+            End Sub)
+    End Sub
+End Class
