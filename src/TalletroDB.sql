@@ -1,8 +1,8 @@
--- The dictionary's table: one row a meaning. En and Ge compare without regard to case, as SQL
--- Server CE's default collation does. P is the word class: 1 verb, 2 noun (2m, 2f, 2n, 2p with
--- the German gender), 3 adjective, 4 adverb, 5 preposition, 6 pronoun, 7 conjunction, 8 number,
--- 9 determiner, 10/11 indefinite/definite article, 13 interjection, 14 prefix, 15 phrase, 99
--- other. ' % _ ^ are stored as <+> <-> <.> <..>.
+-- The dictionary's table: one row a meaning, looked up by En in one direction and by Ge in the
+-- other. En and Ge compare without regard to case, as SQL Server CE's default collation does. P is
+-- the word class: 1 verb, 2 noun (2m, 2f, 2n, 2p with the German gender), 3 adjective, 4 adverb,
+-- 5 preposition, 6 pronoun, 7 conjunction, 8 number, 9 determiner, 10/11 indefinite/definite
+-- article, 13 interjection, 14 prefix, 15 phrase, 99 other. ' % _ ^ are stored as <+> <-> <.> <..>.
 CREATE TABLE EnGe (En TEXT COLLATE NOCASE, Ge TEXT COLLATE NOCASE, P TEXT);
 INSERT INTO EnGe (En, Ge, P) VALUES
 ('house', 'Haus', '2n'),
@@ -34,16 +34,8 @@ INSERT INTO EnGe (En, Ge, P) VALUES
 ('it<+>s', 'es ist', '15'),
 ('the', 'der', '11'),
 ('a', 'ein', '10'),
-('Haus', 'house', '2n'),
-('Haus', 'home', '2n'),
-('Bank', 'bank', '2f'),
-('Bank', 'bench', '2f'),
-('Tisch', 'table', '2m'),
-('Tür', 'door', '2f'),
-('Leute', 'people', '2p'),
-('gehen', 'go', '1'),
-('gehen', 'walk', '1'),
-('schnell', 'fast', '3'),
-('schnell', 'quick', '3'),
-('groß', 'big', '3'),
-('groß', 'tall', '3');
+('home', 'Haus', '2n'),
+('bench', 'Bank', '2f'),
+('walk', 'gehen', '1'),
+('quick', 'schnell', '3'),
+('tall', 'groß', '3');

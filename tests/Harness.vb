@@ -18,6 +18,7 @@ Friend Module Harness
 
     Private ReadOnly steps As New Queue(Of KeyValuePair(Of String, Action(Of Form)))
     Friend ReadOnly Messages As New List(Of String)
+    Private ReadOnly Unexpected As New List(Of String)
 
     ''' <summary>Runs body on a new STA thread with the program started in a fresh folder.</summary>
     Friend Sub RunProgram(ByVal body As Action, Optional ByVal freshFolder As Boolean = True)
@@ -46,7 +47,10 @@ Friend Module Harness
         If Not thread.Join(60000) Then Throw New TimeoutException("The program did not come back; a dialog waits for an answer.")
         Dim pending As Integer = steps.Count
         steps.Clear()
+        Dim shown As String = String.Join(" | ", Unexpected)
+        Unexpected.Clear()
         If failure IsNot Nothing Then Throw New Exception(failure.ToString())
+        Assert.Equal("", shown)
         Assert.Equal(0, pending)
     End Sub
 
@@ -62,7 +66,24 @@ Friend Module Harness
         Next
         MakeDatabase(IO.Path.Combine(Folder, "TalletroDB.sdf"))
         Messages.Clear()
+        ' What a new process of the program starts with.
+        Global.Talletro.en.Variables.intNumberOfSearches = 0
+        Global.Talletro.en.Variables.blLoadVerbs = True
     End Sub
+
+    ''' <summary>Does what a control does on a click, a key or a tick: calls its protected On... method.</summary>
+    Friend Sub Raise(ByVal target As Object, ByVal method As String, ByVal args As EventArgs)
+        target.GetType().GetMethod(method, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(target, {args})
+    End Sub
+
+    Friend Sub ClickToolbar(ByVal button As ToolBarButton)
+        button.Pushed = True
+        Raise(button.Parent, "OnButtonClick", New ToolBarButtonClickEventArgs(button))
+    End Sub
+
+    Friend Function Texts(ByVal items As IEnumerable) As String()
+        Return items.Cast(Of Object).Select(Function(item) If(TypeOf item Is TreeNode, CType(item, TreeNode).Text, item.ToString())).ToArray()
+    End Function
 
     ''' <summary>A database made from the program's TalletroDB.sql.</summary>
     Friend Sub MakeDatabase(ByVal path As String)
@@ -108,10 +129,14 @@ Friend Module Harness
     End Function
 
     Private Sub RunStep(ByVal sender As Object, ByVal e As EventArgs)
-        If steps.Count = 0 Then Exit Sub
         Dim newest As Form = Application.OpenForms.Cast(Of Form)().LastOrDefault(Function(f) f.Visible)
-        If newest IsNot Nothing AndAlso newest.GetType().Name = steps.Peek().Key Then
+        If newest Is Nothing Then Exit Sub
+        If steps.Count > 0 AndAlso newest.GetType().Name = steps.Peek().Key Then
             steps.Dequeue().Value.Invoke(newest)
+        ElseIf newest.GetType().Name = "MessageBoxForm" Then
+            ' A message the test did not expect: it is kept for the failure and closed.
+            Unexpected.Add(CStr(Field(newest, "msgbox_text")))
+            newest.Close()
         End If
     End Sub
 
