@@ -24,8 +24,7 @@ Public Class Talletro
     'Alle Datasets für den Datagrid erstellen
     Dim dvSearch As DataView
     ''' <summary>
-    ''' Holds the rows of the last GetMeanings call, or of the last lbMean selection, which replaces
-    ''' them with the rows of the selected meaning. EditEntry reads whichever set was stored last.
+    ''' Holds the rows of the word that the last GetMeanings call showed; EditEntry reads them.
     ''' </summary>
     Dim drvCrowd() As DataRowView 'Alle gefundenen Zeilen (Wörter bzw. Bedeutungen) werden hierhin kopiert
     ''' <summary>
@@ -650,12 +649,12 @@ Public Class Talletro
             'dann wird auch drvCrowd auch gefüllt, da ansonsten Fehler auftreten
             'könnten
             If intFindNewWord <> -1 Then
-                'Alle Zeilen mit der gesuchten Bedeutung werden in die drvCrowd() kopiert
-                drvCrowd = dvSearch.FindRows(lbMean.SelectedItem.ToString().Replace(" (m)", "").Replace(" (f)", "").Replace(" (n)", "").Replace(" (pl)", ""))
+                'Alle Zeilen mit der gesuchten Bedeutung werden in drvMeanRows() kopiert; drvCrowd behält die Zeilen des Wortes
+                Dim drvMeanRows() As DataRowView = dvSearch.FindRows(lbMean.SelectedItem.ToString().Replace(" (m)", "").Replace(" (f)", "").Replace(" (n)", "").Replace(" (pl)", ""))
                 lblPOSlbMean.Text = ""
 
                 ' Labels are joined with "; ", so two word classes give "label1; label2".
-                For Each drvElement In drvCrowd
+                For Each drvElement In drvMeanRows
                     strPOSlbMean = ChangePOSIndexToText(drvElement.Item("P").ToString(), False)
                     'Am Anfang wird angenommen, dass der Wortartenindex auch in die lblPOS geschrieben
                     'werden soll; durch Funktion wird dies aber wieder rückgängig gemacht, sollte der bereits drinnen stehen
@@ -1722,8 +1721,9 @@ Public Class Talletro
                 cmd.Parameters.Clear()
 
                 'Gelöschte Einträge wieder aus der Liste holen
+                ' The history entry is matched as RememberSearchedWords stores it: direction prefix, no suffix.
+                strList = If(strDirectionOfTranslation = "EnGe", strRemStartEN, strRemStartGE) & strList.Replace(" (m)", "").Replace(" (f)", "").Replace(" (n)", "").Replace(" (pl)", "")
                 If lbOldWords.Items.Contains(strList) Then
-                    ' The history entry is matched by its displayed text, suffix included.
                     lbOldWords.Items.Remove(strList)
                 End If
 

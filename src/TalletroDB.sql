@@ -16,6 +16,8 @@ INSERT INTO EnGe (En, Ge, P) VALUES
 ('car', 'Auto', '2n'),
 ('car', 'Wagen', '2m'),
 ('car park', 'Parkplatz', '2m'),
+('carriage', 'Wagen', '2m'),
+('carriage', 'Kutsche', '2f'),
 ('sports car', 'Sportwagen', '2m'),
 ('scar', 'Narbe', '2f'),
 ('go', 'gehen', '1'),

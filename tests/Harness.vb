@@ -132,13 +132,32 @@ Friend Module Harness
         Dim newest As Form = Application.OpenForms.Cast(Of Form)().LastOrDefault(Function(f) f.Visible)
         If newest Is Nothing Then Exit Sub
         If steps.Count > 0 AndAlso newest.GetType().Name = steps.Peek().Key Then
-            steps.Dequeue().Value.Invoke(newest)
+            ' Run from the message queue, not inside this tick, so that a dialog it opens has its own loop.
+            Dim action As Action(Of Form) = steps.Dequeue().Value
+            newest.BeginInvoke(New Action(Sub()
+                                              Try
+                                                  action(newest)
+                                              Catch ex As Exception
+                                                  Unexpected.Add(ex.ToString())
+                                              End Try
+                                          End Sub))
         ElseIf newest.GetType().Name = "MessageBoxForm" Then
             ' A message the test did not expect: it is kept for the failure and closed.
             Unexpected.Add(CStr(Field(newest, "msgbox_text")))
             newest.Close()
         End If
     End Sub
+
+    Friend Sub Search(ByVal word As String)
+        Forms.Talletro.txtSearch.Text = word
+        Forms.Talletro.btnSearch.PerformClick()
+        Pump(200)
+    End Sub
+
+    ''' <summary>The tree of meanings, a line a word class: "class: meaning, meaning".</summary>
+    Friend Function Meanings() As String()
+        Return Forms.Talletro.trvMean.Nodes.Cast(Of TreeNode).Select(Function(node) node.Text & ": " & String.Join(", ", Texts(node.Nodes))).ToArray()
+    End Function
 
     ''' <summary>Lets the program's timers and messages run for the given time.</summary>
     Friend Sub Pump(ByVal milliseconds As Integer)

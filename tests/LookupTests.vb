@@ -8,16 +8,6 @@ Public Class LookupTests
         End Get
     End Property
 
-    Private Shared Sub Search(ByVal word As String)
-        Main.txtSearch.Text = word
-        Main.btnSearch.PerformClick()
-        Pump(200)
-    End Sub
-
-    Private Shared Function Meanings() As String()
-        Return Main.trvMean.Nodes.Cast(Of TreeNode).Select(Function(node) node.Text & ": " & String.Join(", ", Texts(node.Nodes))).ToArray()
-    End Function
-
     <Fact>
     Public Sub GoSearchesPrefixAndSelectsTheFirstWord()
         RunProgram(
@@ -88,12 +78,12 @@ Public Class LookupTests
                 Assert.Equal({"with", "without"}, Texts(Main.lbWords.Items))
                 Forms.Options.rbtnTXTextended.Checked = True
                 Search("car")
-                Assert.Equal({"car", "car park", "sports car"}, Texts(Main.lbWords.Items))
+                Assert.Equal({"car", "car park", "carriage", "sports car"}, Texts(Main.lbWords.Items))
                 Search("go")
                 Assert.Equal({"go"}, Texts(Main.lbWords.Items))
                 Forms.Options.rbtnTXTglobal.Checked = True
                 Search("car")
-                Assert.Equal({"car", "car park", "scar", "sports car"}, Texts(Main.lbWords.Items))
+                Assert.Equal({"car", "car park", "carriage", "scar", "sports car"}, Texts(Main.lbWords.Items))
             End Sub)
     End Sub
 
