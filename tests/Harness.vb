@@ -44,7 +44,9 @@ Friend Module Harness
             End Sub)
         thread.SetApartmentState(ApartmentState.STA)
         thread.Start()
-        If Not thread.Join(60000) Then Throw New TimeoutException("The program did not come back; a dialog waits for an answer.")
+        If Not thread.Join(60000) Then
+            Throw New TimeoutException("The program did not come back; steps left: " & steps.Count & ", messages: " & String.Join(" | ", Messages.Concat(Unexpected)))
+        End If
         Dim pending As Integer = steps.Count
         steps.Clear()
         Dim shown As String = String.Join(" | ", Unexpected)
@@ -53,6 +55,12 @@ Friend Module Harness
         Assert.Equal("", shown)
         Assert.Equal(0, pending)
     End Sub
+
+    Friend ReadOnly Property SettingsLines As String()
+        Get
+            Return IO.File.ReadAllLines(IO.Path.Combine(Folder, "settings.txt"))
+        End Get
+    End Property
 
     Friend Sub MakeFreshFolder()
         For Each name As String In {"settings.txt", "RemWords.txt", "urls.txt", "key.txt", "nosqlb", "sqlce_wince", "TalletroDB.sdf"}
@@ -95,9 +103,9 @@ Friend Module Harness
         End Using
     End Sub
 
-    Friend Function Query(ByVal sql As String) As List(Of String)
+    Friend Function Query(ByVal sql As String, Optional ByVal database As String = Nothing) As List(Of String)
         Dim rows As New List(Of String)
-        Using connection As New SqliteConnection("Data Source=" & IO.Path.Combine(Folder, "TalletroDB.sdf"))
+        Using connection As New SqliteConnection("Data Source=" & If(database, IO.Path.Combine(Folder, "TalletroDB.sdf")))
             connection.Open()
             Using reader As SqliteDataReader = New SqliteCommand(sql, connection).ExecuteReader()
                 While reader.Read()
