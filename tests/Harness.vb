@@ -45,7 +45,8 @@ Friend Module Harness
         thread.SetApartmentState(ApartmentState.STA)
         thread.Start()
         If Not thread.Join(60000) Then
-            Throw New TimeoutException("The program did not come back; steps left: " & steps.Count & ", messages: " & String.Join(" | ", Messages.Concat(Unexpected)))
+            Throw New TimeoutException("The program did not come back; steps left: " & steps.Count & ", messages: " & String.Join(" | ", Messages.Concat(Unexpected)) &
+                                       ", open: " & String.Join(", ", Application.OpenForms.Cast(Of Form).Select(Function(form) form.GetType().Name)))
         End If
         Dim pending As Integer = steps.Count
         steps.Clear()

@@ -40,6 +40,36 @@ Public Class StartTests
     End Sub
 
     <Fact>
+    Public Sub MissingDatabaseIsAskedForAndOnlyATalletroDBFileIsTaken()
+        Dim elsewhere As String = IO.Path.Combine(IO.Path.GetTempPath(), "talletro-db", "TalletroDB.sdf")
+        MakeFreshFolder()
+        IO.Directory.CreateDirectory(IO.Path.GetDirectoryName(elsewhere))
+        IO.File.Delete(elsewhere)
+        IO.File.Move(IO.Path.Combine(Folder, "TalletroDB.sdf"), elsewhere)
+        Reply(DialogResult.OK)
+        WhenShown("DialogForm", Sub(dialog) ChooseFile(dialog, elsewhere))
+        Reply(DialogResult.OK)
+        WhenShown("DialogForm", Sub(dialog) ChooseFile(dialog, IO.Path.Combine(Folder, "verbs.txt")))
+        Reply(DialogResult.OK)
+        RunProgram(
+            Sub()
+                Assert.Equal(elsewhere, SettingsLines(10))
+                Search("table")
+                Assert.Equal({"Substantiv: Tisch (m)"}, Meanings())
+                Global.Talletro.en.Variables.strDataPath = Folder & "\TalletroDB.sdf"
+                Assert.False(Global.Talletro.en.Subs.SearchDB())
+                Dim variables = {Global.Talletro.en.Variables.strMsgBoxShowDB, Global.Talletro.en.Variables.strMsgBoxWrongDBSelected}
+                Assert.Equal({variables(0), variables(0), variables(1)}, Messages)
+            End Sub, freshFolder:=False)
+    End Sub
+
+    ''' <summary>Types the path into the file dialog's name box and presses Open.</summary>
+    Private Shared Sub ChooseFile(ByVal dialog As Form, ByVal path As String)
+        dialog.Controls.OfType(Of ComboBox)().First(Function(box) box.GetType() Is GetType(ComboBox) AndAlso box.Text.EndsWith(".sdf")).Text = path
+        dialog.Controls.OfType(Of Button)().First(Function(button) button.Text = "Open").PerformClick()
+    End Sub
+
+    <Fact>
     Public Sub InfoShowsTheProgramBox()
         Reply(DialogResult.OK)
         RunProgram(Sub() Forms.Talletro.mmiInfo.PerformClick())
