@@ -552,7 +552,7 @@ Partial Class Options
                     Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
         Me.btnMoveDB.Location = New System.Drawing.Point(2, 207)
         Me.btnMoveDB.Name = "btnMoveDB"
-        Me.btnMoveDB.Size = New System.Drawing.Size(248, 20)
+        Me.btnMoveDB.Size = New System.Drawing.Size(248, 23)
         Me.btnMoveDB.TabIndex = 0
         Me.btnMoveDB.Text = "Datenbank verschieben"
         '

@@ -63,7 +63,7 @@ Option Explicit On
         Me.btnRegTest.Anchor = System.Windows.Forms.AnchorStyles.Top
         Me.btnRegTest.Location = New System.Drawing.Point(17, 143)
         Me.btnRegTest.Name = "btnRegTest"
-        Me.btnRegTest.Size = New System.Drawing.Size(100, 20)
+        Me.btnRegTest.Size = New System.Drawing.Size(100, 23)
         Me.btnRegTest.TabIndex = 3
         Me.btnRegTest.Text = "Testen"
         '
@@ -72,7 +72,7 @@ Option Explicit On
         Me.btnRegCode.Anchor = System.Windows.Forms.AnchorStyles.Top
         Me.btnRegCode.Location = New System.Drawing.Point(123, 143)
         Me.btnRegCode.Name = "btnRegCode"
-        Me.btnRegCode.Size = New System.Drawing.Size(100, 20)
+        Me.btnRegCode.Size = New System.Drawing.Size(100, 23)
         Me.btnRegCode.TabIndex = 4
         Me.btnRegCode.Text = "Code eingeben"
         '
@@ -91,7 +91,7 @@ Option Explicit On
         Me.btnCheckCode.Anchor = System.Windows.Forms.AnchorStyles.Top
         Me.btnCheckCode.Location = New System.Drawing.Point(17, 143)
         Me.btnCheckCode.Name = "btnCheckCode"
-        Me.btnCheckCode.Size = New System.Drawing.Size(100, 20)
+        Me.btnCheckCode.Size = New System.Drawing.Size(100, 23)
         Me.btnCheckCode.TabIndex = 6
         Me.btnCheckCode.Text = "OK"
         Me.btnCheckCode.Visible = False
@@ -101,7 +101,7 @@ Option Explicit On
         Me.btnCancelCodeEntry.Anchor = System.Windows.Forms.AnchorStyles.Top
         Me.btnCancelCodeEntry.Location = New System.Drawing.Point(123, 143)
         Me.btnCancelCodeEntry.Name = "btnCancelCodeEntry"
-        Me.btnCancelCodeEntry.Size = New System.Drawing.Size(100, 20)
+        Me.btnCancelCodeEntry.Size = New System.Drawing.Size(100, 23)
         Me.btnCancelCodeEntry.TabIndex = 9
         Me.btnCancelCodeEntry.Text = "Abbrechen"
         Me.btnCancelCodeEntry.Visible = False
