@@ -13,36 +13,37 @@ Public Class RegTests
         SaveSetting("WinSYSrun", "59x3", "Icon", Date.Now.AddDays(-daysAgo).ToString())
     End Sub
 
-    <Fact>
-    Public Sub RegisterShowsDaysAndSearchesLeftAndTryClosesIt()
-        Dim text As String = Nothing
+    ''' <summary>Notes the reminder's text and presses Try.</summary>
+    Private Shared Sub NoteReminderAndTry(ByVal texts As List(Of String))
         WhenShown("frmReg",
             Sub(dialog)
-                text = Reg.lblReg1.Text
+                texts.Add(Reg.lblReg1.Text)
                 Reg.btnRegTest.PerformClick()
             End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub RegisterShowsDaysAndSearchesLeftAndTryClosesIt()
+        Dim texts As New List(Of String)
+        NoteReminderAndTry(texts)
         RunProgram(
             Sub()
                 Search("car")
                 Forms.Talletro.mmiShowReg.PerformClick()
-                Assert.StartsWith("Sie können das Programm noch 30 Tage lang testen (max. 249 Suchen).", text)
+                Assert.StartsWith("Sie können das Programm noch 30 Tage lang testen (max. 249 Suchen).", texts.Single())
                 Assert.False(Reg.Visible)
             End Sub)
     End Sub
 
     <Fact>
     Public Sub TimerShowsTheReminderFromTheFourteenthDayOn()
-        Dim text As String = Nothing
-        WhenShown("frmReg",
-            Sub(dialog)
-                text = Reg.lblReg1.Text
-                Reg.btnRegTest.PerformClick()
-            End Sub)
+        Dim texts As New List(Of String)
+        NoteReminderAndTry(texts)
         StartsOfTrial(20)
         RunProgram(
             Sub()
                 Pump(1500)
-                Assert.StartsWith("Sie können das Programm noch 10 Tage lang testen", text)
+                Assert.StartsWith("Sie können das Programm noch 10 Tage lang testen", texts.Single())
                 Assert.False(Forms.Talletro.txtSearch.ReadOnly)
             End Sub, freshFolder:=False)
     End Sub
