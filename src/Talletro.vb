@@ -1612,8 +1612,8 @@ Public Class Talletro
     End Sub
     'Eintragung editieren
     Private Sub EditEntry()
-        ' Fills EditAdd from drvCrowd, meaning the rows stored by the last GetMeanings call or
-        ' lbMean selection, not from a new query.
+        ' Fills EditAdd from drvCrowd, meaning the rows stored by the last GetMeanings call, not
+        ' from a new query.
         Dim int, intMeanCount As Integer
         Dim strEditMean(100), strEditPOS(100) As String
         EditAdd.txtEditWord.Text = "" 'Keyword Clearen
