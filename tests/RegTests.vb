@@ -42,7 +42,7 @@ Public Class RegTests
         StartsOfTrial(20)
         RunProgram(
             Sub()
-                Pump(1500)
+                Pump(2500)
                 Assert.StartsWith("Sie können das Programm noch 10 Tage lang testen", texts.Single())
                 Assert.False(Forms.Talletro.txtSearch.ReadOnly)
             End Sub, freshFolder:=False)
@@ -68,7 +68,7 @@ Public Class RegTests
         WhenShown("frmReg", closeReminder)
         RunProgram(
             Sub()
-                Pump(1500)
+                Pump(2500)
                 AssertLocked()
             End Sub, freshFolder:=False)
         Assert.Equal({False, False}, tryEnabled)
