@@ -104,7 +104,7 @@ Public Class EditTests
         Reply(DialogResult.OK)
         RunProgram(
             Sub()
-                Query("INSERT INTO EnGe (En, Ge, P) VALUES " & String.Join(", ", Enumerable.Range(1, 51).Select(Function(index) "('many', 'viele" & index & "', '3')")))
+                Query("WITH RECURSIVE n(i) AS (SELECT 1 UNION ALL SELECT i + 1 FROM n WHERE i < 51) INSERT INTO EnGe (En, Ge, P) SELECT 'many', 'viele' || i, '3' FROM n")
                 Search("many")
                 Forms.Talletro.mmiEditEntry.PerformClick()
                 Assert.Equal({Variables.strMsgboxToManyMeans}, Messages)
