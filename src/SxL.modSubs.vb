@@ -154,6 +154,7 @@ Module Subs
                 strShowTaskIcon = srSettings.ReadLine
                 strDataPath = srSettings.ReadLine
                 srSettings.Close()
+                SetSettings(True, False)
                 If SearchDB() = False Then
                     MsgBox(strMsgBoxDBNotFound, MsgBoxStyle.Critical, "Talletro")
                     Try
@@ -167,8 +168,6 @@ Module Subs
                             Catcher(ex)
                         End Try
                     End Try
-                Else
-                    SetSettings(True, False)
                 End If
             Catch ex As Exception
                 LoadAndSetSettings(True)

@@ -41,11 +41,7 @@ Public Class StartTests
 
     <Fact>
     Public Sub MissingDatabaseIsAskedForAndOnlyATalletroDBFileIsTaken()
-        Dim elsewhere As String = IO.Path.Combine(IO.Path.GetTempPath(), "talletro-db", "TalletroDB.sdf")
-        MakeFreshFolder()
-        IO.Directory.CreateDirectory(IO.Path.GetDirectoryName(elsewhere))
-        IO.File.Delete(elsewhere)
-        IO.File.Move(IO.Path.Combine(Folder, "TalletroDB.sdf"), elsewhere)
+        Dim elsewhere As String = FreshFolderWithTheDatabaseElsewhere()
         Reply(DialogResult.OK)
         WhenShown("DialogForm", Sub(dialog) ChooseFile(dialog, elsewhere))
         Reply(DialogResult.OK)
@@ -62,6 +58,24 @@ Public Class StartTests
                 Assert.Equal({variables(0), variables(0), variables(1)}, Messages)
             End Sub, freshFolder:=False)
     End Sub
+
+    <Fact>
+    Public Sub MissingDatabaseIsAskedForInTheLanguageOfTheSettings()
+        Dim elsewhere As String = FreshFolderWithTheDatabaseElsewhere()
+        IO.File.WriteAllLines(IO.Path.Combine(Folder, "settings.txt"), {"button", "simple", "0,75", "english", "tree", "blue", "symbols", "beige", "EnGe", "yes", Folder & "\TalletroDB.sdf"})
+        Reply(DialogResult.OK)
+        WhenShown("DialogForm", Sub(dialog) ChooseFile(dialog, elsewhere))
+        RunProgram(Sub() Assert.Equal({"Database not found! Please enter the correct location of the database!"}, Messages), freshFolder:=False)
+    End Sub
+
+    Private Shared Function FreshFolderWithTheDatabaseElsewhere() As String
+        Dim elsewhere As String = IO.Path.Combine(IO.Path.GetTempPath(), "talletro-db", "TalletroDB.sdf")
+        MakeFreshFolder()
+        IO.Directory.CreateDirectory(IO.Path.GetDirectoryName(elsewhere))
+        IO.File.Delete(elsewhere)
+        IO.File.Move(IO.Path.Combine(Folder, "TalletroDB.sdf"), elsewhere)
+        Return elsewhere
+    End Function
 
     ''' <summary>Types the path into the file dialog's name box and presses Open.</summary>
     Private Shared Sub ChooseFile(ByVal dialog As Form, ByVal path As String)
