@@ -318,20 +318,19 @@ Public Class EditAdd
                     End If
                 Next
                 Variables.conn.Close()
+
+                Call CleanMean()
+                Talletro.lbWords.Items.Clear()
+            ElseIf result = DialogResult.Cancel Then
+                Variables.blContinueEditAdd = False
             End If
+        End If
 
-            Call CleanMean()
-            Talletro.lbWords.Items.Clear()
-            'continue?
-
-            If Variables.blContinueEditAdd = True Then
-                Call CloseEditAdd()
-            Else
-                blCloseEditAdd = False
-            End If
-
-        ElseIf result = DialogResult.No Then
+        'continue?
+        If Variables.blContinueEditAdd = True Then
             Call CloseEditAdd()
+        Else
+            blCloseEditAdd = False
         End If
 
     End Sub
@@ -426,23 +425,22 @@ Public Class EditAdd
                     End If
                 Next
                 Variables.conn.Close()
+
+                Call CleanMean()
+                Talletro.lbWords.Items.Clear()
+
+            ElseIf result = DialogResult.No Then
+                Variables.conn.Close()
+            ElseIf result = DialogResult.Cancel Then
+                Variables.blContinueEditAdd = False
             End If
+        End If
 
-            Call CleanMean()
-            Talletro.lbWords.Items.Clear()
-
-            'continue?
-
-            If Variables.blContinueEditAdd = True Then
-                Call CloseEditAdd()
-            Else
-                blCloseEditAdd = False
-            End If
-
-
-        ElseIf result = DialogResult.No Then
-            Variables.conn.Close()
+        'continue?
+        If Variables.blContinueEditAdd = True Then
             Call CloseEditAdd()
+        Else
+            blCloseEditAdd = False
         End If
 
     End Sub
@@ -477,6 +475,8 @@ Public Class EditAdd
             ' EditWords again whenever blCancel is False, which would show the save prompt a
             ' second time.
             Variables.blCancel = True
+            ' A refused entry or a cancelled question may have left the veto set.
+            blCloseEditAdd = True
 
             Me.Close()
 

@@ -63,6 +63,72 @@ Public Class EditTests
     End Sub
 
     <Fact>
+    Public Sub AddKeepsItsInputWhenRefusedOrCancelledAlsoFromTheCloseBoxAndNoSavesNothing()
+        Dim kept As New List(Of String)
+        WhenShown("EditAdd", Sub(dialog) dialog.Close())
+        Reply(DialogResult.OK)
+        WhenShown("EditAdd",
+            Sub(dialog)
+                Edit.txtEditWord.Text = "ship"
+                Variables.txtEditMean(0).Text = "Schiff"
+                Variables.cmbEditPOS(0).Text = "Substantiv (n)"
+                Edit.miEditOk.PerformClick()
+            End Sub)
+        Reply(DialogResult.Cancel)
+        WhenShown("EditAdd", Sub(dialog) dialog.Close())
+        Reply(DialogResult.Cancel)
+        WhenShown("EditAdd",
+            Sub(dialog)
+                kept.Add(Edit.txtEditWord.Text & "|" & Variables.txtEditMean(0).Text)
+                Edit.miEditOk.PerformClick()
+            End Sub)
+        Reply(DialogResult.No)
+        RunProgram(
+            Sub()
+                Forms.Talletro.mmiAddEntry.PerformClick()
+                Dim question As String = Variables.strMsgBoxEditAddSaveNewEntryText
+                Assert.Equal({Variables.strMsgboxNoEmptyEntry, question, question, question}, Messages)
+                Assert.Equal({"ship|Schiff"}, kept)
+                Assert.False(Edit.Visible)
+                Assert.Empty(Query("SELECT En FROM EnGe WHERE En = 'ship'"))
+            End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub EditKeepsItsInputWhenRefusedOrCancelledAndNoFromTheCloseBoxChangesNothing()
+        Dim kept As New List(Of String)
+        WhenShown("EditAdd",
+            Sub(dialog)
+                Variables.txtEditMean(1).Text = "Karre"
+                Variables.cmbEditPOS(1).Text = ""
+                dialog.Close()
+            End Sub)
+        Reply(DialogResult.OK)
+        WhenShown("EditAdd",
+            Sub(dialog)
+                Variables.cmbEditPOS(1).Text = "Substantiv (f)"
+                Edit.miEditOk.PerformClick()
+            End Sub)
+        Reply(DialogResult.Cancel)
+        WhenShown("EditAdd",
+            Sub(dialog)
+                kept.Add(Variables.txtEditMean(1).Text & "|" & Variables.cmbEditPOS(1).Text)
+                dialog.Close()
+            End Sub)
+        Reply(DialogResult.No)
+        RunProgram(
+            Sub()
+                Search("car")
+                Forms.Talletro.mmiEditEntry.PerformClick()
+                Dim question As String = Variables.strMsgBoxEditAddSaveChangesText
+                Assert.Equal({Variables.strMsgBoxEditAddPOSText, question, question}, Messages)
+                Assert.Equal({"Karre|Substantiv (f)"}, kept)
+                Assert.False(Edit.Visible)
+                Assert.Equal({"car|Auto|2n", "car|Wagen|2m"}, Query("SELECT En, Ge, P FROM EnGe WHERE En = 'car' ORDER BY Ge"))
+            End Sub)
+    End Sub
+
+    <Fact>
     Public Sub EditShowsTheMeaningsAndReplacesThem()
         Dim shown As String() = Nothing
         WhenShown("EditAdd",
