@@ -42,6 +42,7 @@ Option Explicit On
         'llbReg
         '
         Me.llbReg.Anchor = System.Windows.Forms.AnchorStyles.Top
+        Me.llbReg.AutoSize = True
         Me.llbReg.Location = New System.Drawing.Point(53, 66)
         Me.llbReg.Name = "llbReg"
         Me.llbReg.Size = New System.Drawing.Size(134, 20)

@@ -134,6 +134,11 @@ Public Class frmReg
         End Try
     End Sub
 
+    Private Sub llbReg_SizeChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles llbReg.SizeChanged
+        ' The link is as wide as its text, so it is centred under the text above it.
+        llbReg.Left = (ClientSize.Width - llbReg.Width) \ 2
+    End Sub
+
     Private Sub frmReg_Closing(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles Me.Closing
         blIsShownFrmReg = False
         Try

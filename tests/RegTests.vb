@@ -32,6 +32,9 @@ Public Class RegTests
                 Forms.Talletro.mmiShowReg.PerformClick()
                 Assert.StartsWith("Sie können das Programm noch 30 Tage lang testen (max. 249 Suchen).", texts.Single())
                 Assert.False(Reg.Visible)
+                ' The whole shop link shows (Mono clips a centred link text narrower than its label), centred under the text above it.
+                Assert.Equal(Reg.llbReg.PreferredWidth, Reg.llbReg.Width)
+                Assert.InRange(2 * Reg.llbReg.Left + Reg.llbReg.Width - (2 * Reg.lblReg1.Left + Reg.lblReg1.Width), -1, 1)
             End Sub)
     End Sub
 
