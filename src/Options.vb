@@ -162,8 +162,8 @@ Public Class Options
                         System.IO.File.Move(Variables.strDataPath, strMovePath)
                         Variables.strDataPath = strMovePath
                         Variables.strDataSource = Variables.strDataPath & Variables.strDataSourceInfos
-                        ' Edit and Delete use conn, which SearchDB made for the old place.
-                        Variables.conn = New SqlServerCe.SqlCeConnection("Data Source='" & Variables.strDataSource)
+                        ' Edit and Delete use conn, which SearchDB made for the old place: it makes it for the new one.
+                        SearchDB()
                         SaveSettings()
                         MsgBox(Variables.strMsgboxMovingDone, MsgBoxStyle.OkOnly, "Talletro")
                     Else
