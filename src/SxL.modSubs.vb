@@ -23,13 +23,13 @@ Module Subs
             strSearchFullMethod = "simple"
         End If
 
-        ' If the delay text cannot be converted, 0,75 is tried next, and 1 second if that string
-        ' cannot be parsed in the current culture either.
+        ' The delays are written with a comma, which is read as the decimal separator of the
+        ' current culture. If the delay text cannot be converted, 0,75 seconds is taken.
         Try
-            dblSearchDelayAuto = CDbl(Options.cmbDelay.Text)
+            dblSearchDelayAuto = CDbl(Options.cmbDelay.Text.Replace(",", System.Globalization.NumberFormatInfo.CurrentInfo.NumberDecimalSeparator))
         Catch ex As Exception
             Try
-                dblSearchDelayAuto = CDbl("0,75")
+                dblSearchDelayAuto = 0.75
             Catch ex3 As Exception
                 dblSearchDelayAuto = 1
             End Try
@@ -87,7 +87,7 @@ Module Subs
             strSearchMethod = "button"
             strSearchFullMethod = "simple"
             Try
-                dblSearchDelayAuto = CDbl("0,75")
+                dblSearchDelayAuto = 0.75
             Catch ex As Exception
                 dblSearchDelayAuto = 1
             End Try
@@ -138,8 +138,8 @@ Module Subs
         ElseIf StandardSettings = False Then
             ' Any exception in this block falls back to the default settings. That covers a
             ' missing file, a delay line CDbl cannot convert, and exceptions thrown by SearchDB or
-            ' SetSettings. The default path then rewrites the settings file once the database is
-            ' found.
+            ' SetSettings. The reader is closed and the default path then rewrites the settings file
+            ' once the database is found.
             Try
                 srSettings = New System.IO.StreamReader(StartupPath() & strSettingFile, System.Text.Encoding.Default)
                 strSearchMethod = srSettings.ReadLine
@@ -170,6 +170,7 @@ Module Subs
                     End Try
                 End If
             Catch ex As Exception
+                If srSettings IsNot Nothing Then srSettings.Close()
                 LoadAndSetSettings(True)
             End Try
         End If

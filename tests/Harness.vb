@@ -20,11 +20,12 @@ Friend Module Harness
     Friend ReadOnly Messages As New List(Of String)
     Private ReadOnly Unexpected As New List(Of String)
 
-    ''' <summary>Runs body on a new STA thread with the program started in a fresh folder.</summary>
-    Friend Sub RunProgram(ByVal body As Action, Optional ByVal freshFolder As Boolean = True)
+    ''' <summary>Runs body on a new STA thread with the program started in a fresh folder (and in the given culture).</summary>
+    Friend Sub RunProgram(ByVal body As Action, Optional ByVal freshFolder As Boolean = True, Optional ByVal culture As String = Nothing)
         Dim failure As Exception = Nothing
         Dim thread As New Thread(
             Sub()
+                If culture IsNot Nothing Then Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo(culture)
                 Dim tmrSteps As New System.Windows.Forms.Timer With {.Interval = 50}
                 AddHandler tmrSteps.Tick, AddressOf RunStep
                 tmrSteps.Start()

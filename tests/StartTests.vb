@@ -14,6 +14,20 @@ Public Class StartTests
                 Forms.Talletro.btnSearch.PerformClick()
                 Assert.Equal("Tisch (m)", Forms.Talletro.trvMean.Nodes(0).Nodes(0).Text)
             End Sub)
+        ' In an English culture the delays, written with a comma, are the same seconds.
+        WhenShown("Options",
+            Sub(dialog)
+                Forms.Options.cmbDelay.Text = "0,5"
+                dialog.Close()
+            End Sub)
+        Reply(DialogResult.Yes)
+        RunProgram(
+            Sub()
+                Assert.Equal({"0.75", "english"}, SettingsLines.Skip(2).Take(2).ToArray())
+                Assert.Equal(750, Forms.Talletro.tmrSearch.Interval)
+                Forms.Talletro.mmiOptions.PerformClick()
+                Assert.Equal(500, Forms.Talletro.tmrSearch.Interval)
+            End Sub, culture:="en-US")
     End Sub
 
     <Fact>
@@ -37,6 +51,10 @@ Public Class StartTests
                 Assert.Equal({"?e?house", "?g?Tisch"}, main.lbOldWords.Items.Cast(Of String).ToArray())
                 Assert.Equal("shop.example", Forms.frmReg.llbReg.Text)
             End Sub, freshFolder:=False)
+        ' A delay line that is no number gives the defaults, written over the file.
+        MakeFreshFolder()
+        IO.File.WriteAllLines(IO.Path.Combine(Folder, "settings.txt"), {"auto", "global", "abc", "english", "list", "red", "both", "grey", "GeEn", "no", Folder & "\TalletroDB.sdf"})
+        RunProgram(Sub() Assert.Equal({"button", "simple", "0,75", "german", "tree"}, SettingsLines.Take(5).ToArray()), freshFolder:=False)
     End Sub
 
     <Fact>
