@@ -1196,6 +1196,7 @@ Module Subs
             item1.SubItems.Add(ArrLine(3))
             verbs.lvwVerbs.Items.Add(item1)
         Loop
+        File.Close()
     End Sub
 
     Public Sub LoadURL()
