@@ -643,14 +643,14 @@ Public Class Talletro
             dvSearch.Sort = strTargetLanguage
 
             'Suchen bzw. Zähler finden
-            Dim intFindNewWord As Integer = dvSearch.Find(lbMean.SelectedItem.ToString().Replace(" (m)", "").Replace(" (f)", "").Replace(" (n)", "").Replace(" (pl)", ""))
+            Dim intFindNewWord As Integer = dvSearch.Find(lbMean.SelectedItem.ToString().Replace(" (m)", "").Replace(" (f)", "").Replace(" (n)", "").Replace(" (pl)", "").Replace("'", "<+>").Replace("%", "<->").Replace("_", "<.>").Replace("^", "<..>"))
 
             'Wenn die Suche etwas findet, bzw. sich der Zähler darauf bezieht
             'dann wird auch drvCrowd auch gefüllt, da ansonsten Fehler auftreten
             'könnten
             If intFindNewWord <> -1 Then
                 'Alle Zeilen mit der gesuchten Bedeutung werden in drvMeanRows() kopiert; drvCrowd behält die Zeilen des Wortes
-                Dim drvMeanRows() As DataRowView = dvSearch.FindRows(lbMean.SelectedItem.ToString().Replace(" (m)", "").Replace(" (f)", "").Replace(" (n)", "").Replace(" (pl)", ""))
+                Dim drvMeanRows() As DataRowView = dvSearch.FindRows(lbMean.SelectedItem.ToString().Replace(" (m)", "").Replace(" (f)", "").Replace(" (n)", "").Replace(" (pl)", "").Replace("'", "<+>").Replace("%", "<->").Replace("_", "<.>").Replace("^", "<..>"))
                 lblPOSlbMean.Text = ""
 
                 ' Labels are joined with "; ", so two word classes give "label1; label2".
@@ -1615,7 +1615,7 @@ Public Class Talletro
         ' Fills EditAdd from drvCrowd, meaning the rows stored by the last GetMeanings call, not
         ' from a new query.
         Dim int, intMeanCount As Integer
-        Dim strEditMean(100), strEditPOS(100) As String
+        Dim strEditMean(drvCrowd.Length), strEditPOS(drvCrowd.Length) As String
         EditAdd.txtEditWord.Text = "" 'Keyword Clearen
 
         'Meaningstextfelder leeren

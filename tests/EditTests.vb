@@ -168,12 +168,16 @@ Public Class EditTests
     <Fact>
     Public Sub EditRefusesMoreThanFiftyMeanings()
         Reply(DialogResult.OK)
+        Reply(DialogResult.OK)
         RunProgram(
             Sub()
                 Query("WITH RECURSIVE n(i) AS (SELECT 1 UNION ALL SELECT i + 1 FROM n WHERE i < 51) INSERT INTO EnGe (En, Ge, P) SELECT 'many', 'viele' || i, '3' FROM n")
                 Search("many")
                 Forms.Talletro.mmiEditEntry.PerformClick()
-                Assert.Equal({Variables.strMsgboxToManyMeans}, Messages)
+                Query("WITH RECURSIVE n(i) AS (SELECT 1 UNION ALL SELECT i + 1 FROM n WHERE i < 102) INSERT INTO EnGe (En, Ge, P) SELECT 'more', 'mehr' || i, '3' FROM n")
+                Search("more")
+                Forms.Talletro.cmiEditEntry.PerformClick()
+                Assert.Equal({Variables.strMsgboxToManyMeans, Variables.strMsgboxToManyMeans}, Messages)
                 Assert.False(Edit.Visible)
             End Sub)
     End Sub
