@@ -70,9 +70,9 @@ Public Class Options
         End Try
         Try
             ' Checking a radio button below fires its CheckedChanged handler, which sets
-            ' blSettingsChanged. The flag is cleared afterwards so that merely opening the dialog
-            ' does not prompt on close. The first tick comes one Interval (1000 ms) later, so the
-            ' card list is empty until then.
+            ' blSettingsChanged and blSearchMethodChanged. The flags are cleared afterwards so that
+            ' merely opening the dialog does not prompt on close. The first tick comes one Interval
+            ' (1000 ms) later, so the card list is empty until then.
             tmrCheckStorageCards.Enabled = True
             'CheckBoxen laden
             If Variables.strSearchFullMethod = "extended" Then
@@ -85,6 +85,7 @@ Public Class Options
 
             'Setting aufheben
             Variables.blSettingsChanged = False
+            Variables.blSearchMethodChanged = False
         Catch ex As Exception
             Catcher(ex)
         End Try
