@@ -28,11 +28,7 @@ Module Subs
         Try
             dblSearchDelayAuto = CDbl(Options.cmbDelay.Text.Replace(",", System.Globalization.NumberFormatInfo.CurrentInfo.NumberDecimalSeparator))
         Catch ex As Exception
-            Try
-                dblSearchDelayAuto = 0.75
-            Catch ex3 As Exception
-                dblSearchDelayAuto = 1
-            End Try
+            dblSearchDelayAuto = 0.75
         End Try
         If Options.cmbUserLanguage.SelectedIndex = 1 Then
             strUserLanguage = "english"
@@ -86,11 +82,7 @@ Module Subs
             'routine to start with pocket pc language before german and english are translated
             strSearchMethod = "button"
             strSearchFullMethod = "simple"
-            Try
-                dblSearchDelayAuto = 0.75
-            Catch ex As Exception
-                dblSearchDelayAuto = 1
-            End Try
+            dblSearchDelayAuto = 0.75
             Try
                 ' The interface starts in German only when the device culture's English name
                 ' begins with "German". Every other culture, or a failure reading it, gives
