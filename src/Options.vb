@@ -398,7 +398,7 @@ Public Class Options
     End Sub
 
     'functions
-    Private Sub ckbSymbol_CheckStateChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles chbSymbol.CheckStateChanged
+    Private Sub chbSymbol_CheckStateChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles chbSymbol.CheckStateChanged
         Variables.blSettingsChanged = True
         Try
             ' While blSetSettingsNow is True the icon is left alone. If toggling the icon throws,
