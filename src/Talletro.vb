@@ -365,7 +365,7 @@ Public Class Talletro
 #End Region
 #End Region
 
-#Region "Was mit btnSeçrch assoziiert wird"
+#Region "Was mit btnSearch assoziiert wird"
     'Wenn auf den btnSearch geklickt wird
     '--------------------------------------
     Private Sub btnSearch_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnSearch.Click
