@@ -102,16 +102,16 @@ Module Variables
 
     Public blFirstTime As Boolean = False
 
-    Public strMsgBoxInfo As String = "Talletro: Version 2.0" & Chr(13) & Chr(10) & "Wörterbuch: Professional" & Chr(13) & Chr(10) & "Deutsch - Englisch" & Chr(13) & Chr(10) & "über 246.000 Stichwörter" & Chr(13) & Chr(10) & "über 487.000 Einträge" & Chr(13) & Chr(10) & Chr(13) & Chr(10) & "© 2007/2008 Talletro"
+    Public strMsgBoxInfo As String = "Talletro: Version 2.0" & vbNewLine & "Wörterbuch: Professional" & vbNewLine & "Deutsch - Englisch" & vbNewLine & "über 246.000 Stichwörter" & vbNewLine & "über 487.000 Einträge" & vbNewLine & vbNewLine & "© 2007/2008 Talletro"
     Public strDataSourceInfos As String = "'; LCID=1031; Password='DATABASE_PASSWORD_PLACEHOLDER'; autoshrink threshold = 0;"
 
 
     Public Sub SetMsgBoxInfo(ByVal English As Boolean)
 
         If English = False Then
-            strMsgBoxInfo = "Talletro: Version 2.0" & Chr(13) & Chr(10) & "Wörterbuch: Professional" & Chr(13) & Chr(10) & "Deutsch - Englisch" & Chr(13) & Chr(10) & "über 246.000 Stichwörter" & Chr(13) & Chr(10) & "über 487.000 Einträge" & Chr(13) & Chr(10) & Chr(13) & Chr(10) & "© 2007/2008 Talletro"
+            strMsgBoxInfo = "Talletro: Version 2.0" & vbNewLine & "Wörterbuch: Professional" & vbNewLine & "Deutsch - Englisch" & vbNewLine & "über 246.000 Stichwörter" & vbNewLine & "über 487.000 Einträge" & vbNewLine & vbNewLine & "© 2007/2008 Talletro"
         Else
-            strMsgBoxInfo = "Talletro: Version 2.0" & Chr(13) & Chr(10) & "Dictionary: Professional" & Chr(13) & Chr(10) & "German - English" & Chr(13) & Chr(10) & "more than 246.000 keywords" & Chr(13) & Chr(10) & "more than 487.000 entries" & Chr(13) & Chr(10) & Chr(13) & Chr(10) & "© 2007/2008 Talletro"
+            strMsgBoxInfo = "Talletro: Version 2.0" & vbNewLine & "Dictionary: Professional" & vbNewLine & "German - English" & vbNewLine & "more than 246.000 keywords" & vbNewLine & "more than 487.000 entries" & vbNewLine & vbNewLine & "© 2007/2008 Talletro"
         End If
 
     End Sub
