@@ -491,8 +491,7 @@ Public Class EditAdd
 
     Private Sub cmbEditAddDirection_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmbEditAddDirection.SelectedIndexChanged
 
-        ' The labels follow the interface language, while the direction box items are always
-        ' German.
+        ' The labels follow the interface language.
         If Variables.strUserLanguage = "german" Then
 
             If cmbEditAddDirection.SelectedIndex = 0 Then
