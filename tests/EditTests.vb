@@ -1,6 +1,6 @@
 Imports Talletro.en
 
-''' <summary>J9 to J11: add, edit and delete an entry.</summary>
+''' <summary>Adding, editing and deleting an entry.</summary>
 Public Class EditTests
     Private Shared ReadOnly Property Edit As Global.Talletro.en.EditAdd
         Get

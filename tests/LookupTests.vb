@@ -1,6 +1,6 @@
 Imports Talletro.en
 
-''' <summary>J2 to J8: search, meanings, direction, translate, history.</summary>
+''' <summary>Search, meanings, direction, translate, history.</summary>
 Public Class LookupTests
     Private Shared ReadOnly Property Main As Global.Talletro.en.Talletro
         Get

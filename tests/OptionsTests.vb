@@ -1,6 +1,6 @@
 Imports Talletro.en
 
-''' <summary>J12 irregular verbs, J13 Options, J14 moving the database, J17 tray icon.</summary>
+''' <summary>Irregular verbs, Options, moving the database, tray icon.</summary>
 Public Class OptionsTests
     Private Shared ReadOnly Property Opt As Global.Talletro.en.Options
         Get

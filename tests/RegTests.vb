@@ -1,6 +1,6 @@
 Imports Talletro.en
 
-''' <summary>J15 trial and registration. Only wrong codes are used.</summary>
+''' <summary>Trial and registration. Only wrong codes are used.</summary>
 Public Class RegTests
     Private Shared ReadOnly Property Reg As Global.Talletro.en.frmReg
         Get

@@ -1,4 +1,4 @@
-''' <summary>J1 start, J16 Info, J18 Quit.</summary>
+''' <summary>Start, Info and Quit.</summary>
 Public Class StartTests
 
     <Fact>
